@@ -364,6 +364,8 @@ Public Class Form1
     Private Sub ListView1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ListView1.MouseDown
         Dim i As Integer
         Dim lv As ListView = sender
+        ' A press outside the list is ignored too (Mono's HitTest throws for such a point).
+        If Not lv.ClientRectangle.Contains(e.Location) Then Exit Sub
         i = GetListViewItemIndex(lv, e)
         Dim Col As Integer = GetListViewSubitemIndex(lv, e)
         ' A click that lands outside any item is ignored.

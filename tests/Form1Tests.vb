@@ -58,6 +58,14 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Sub PressOutsideTheListIsIgnored()
+        Dim f As Form1 = TranslatedForm()
+        Click(f.ListView1, -20, f.ListView1.Items(0).Bounds.Top + 3)
+        Assert.Equal("A = W * H", f.RichTextBox2.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub TestSubstitutesTheSelectedSolutionIntoTheFormula()
         Dim f As Form1 = TranslatedForm()
         f.RichTextBox4.Text = "Width = Area / Height" & vbLf & "Height = Area / Width"
