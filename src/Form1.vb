@@ -278,7 +278,7 @@ Public Class Form1
         mathNotationEquation = " " & TranslateToMathNotation(mathNotationEquation).Trim & " "
 
         ' Extract the Result for Math Notation
-        mathNotationResult = singleLetter.Trim.Substring(i + 1)
+        mathNotationResult = singleLetter.Substring(i + 1)
         mathNotationResult = " (" & TranslateToMathNotation(mathNotationResult).Trim & ") "
 
         ' From the DotNetFormula, change the Math notation equation to Result

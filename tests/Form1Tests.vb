@@ -79,6 +79,15 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Sub TestTakesASingleIndentedSolution()
+        Dim f As Form1 = TranslatedForm()
+        f.RichTextBox4.Text = "  Height = Area / Width"
+        f.btn_Test.PerformClick()
+        Assert.Equal("Area = Width * ( Area / Width )", f.RichTextBox1.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub SliderSetsTheBoxesZoom()
         Dim f As Form1 = NewForm()
         Raise(f.MyTrackBar1, "OnKeyDown", New KeyEventArgs(Keys.Right))
