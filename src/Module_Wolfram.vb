@@ -99,6 +99,7 @@ Module Module_Wolfram
                 If failure Is Nothing Then failure = "waiting stopped"
                 client.CancelAsync()
             End If
+            waitingWindow.Close()
         End Using
         If xml Is Nothing Then Return "No response from Wolfram Alpha: " & failure
         Return ResultsToText(xml)
