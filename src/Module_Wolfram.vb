@@ -57,8 +57,9 @@ Module Module_Wolfram
             SetTextUsingUndo(rtb, "Query opened in the browser as XML:" & vbCrLf & address)
         Else
             Dim answer As String = DownloadAndWait(address)
-            ' The form may have been closed while waiting.
-            If Not rtb.IsDisposed Then SetTextUsingUndo(rtb, answer)
+            ' The form may have been closed while waiting: Mono dropped its quit message then.
+            If rtb.IsDisposed Then End
+            SetTextUsingUndo(rtb, answer)
         End If
     End Sub
 
