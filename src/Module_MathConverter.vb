@@ -148,6 +148,8 @@ Module Module_MathConverter
 
     Private Function RemoveKeywords(ByVal s As String) As String
 
+        ' Padding lets a keyword at the very start or end match.
+        s = " " & s & " "
         For Each k As String In VbNetKeywordsArray
             s = Replace(s, " " & k & "(", " ", , , CompareMethod.Text)
             s = Replace(s, " " & k & " ", " ", , , CompareMethod.Text)
@@ -320,6 +322,8 @@ Module Module_MathConverter
     End Function
 
     Friend Function EnsureCleanVbNetNotation(ByVal s As String) As String
+        ' Padding lets a constant at the very end match.
+        s = " " & s & " "
         s = Replace(s, " arcsin ", " Asin ", , , CompareMethod.Text)
         s = Replace(s, " arccos ", " Acos ", , , CompareMethod.Text)
         s = Replace(s, " arctan ", " Atan ", , , CompareMethod.Text)
@@ -357,7 +361,7 @@ Module Module_MathConverter
         ' next line is not for .Net but for exact results display
         s = Replace(s, " ≈ ", " = ", , , CompareMethod.Binary)
 
-        Return (s)
+        Return (s.Trim)
     End Function
 
     Friend Function AddMultiplySymbols(ByVal s As String) As String

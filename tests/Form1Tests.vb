@@ -20,6 +20,11 @@ Public Class Form1Tests
         Assert.Equal("A = W * H", f.RichTextBox2.Text)
         Assert.Equal({"H Height", "W Width", "A Area"},
                      f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Trim & " " & i.SubItems(1).Text))
+        f.RichTextBox1.Text = "Math.Sqrt(Area) = Side * Math.PI"
+        f.btn_TranslateBaseFormula.PerformClick()
+        Assert.Equal("Sqrt ( A ) = S * π", f.RichTextBox2.Text)
+        Assert.Equal({"A Area", "S Side"},
+                     f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Trim & " " & i.SubItems(1).Text))
         f.Close()
     End Sub
 

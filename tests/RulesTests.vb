@@ -4,9 +4,10 @@ Public Class RulesTests
     Sub ReverseTranslationKeepsOneLetterSolutionsWithoutConditions()
         Dim f As Form1 = TranslatedForm()
         f.RichTextBox3.Text = "Solution" & vbLf & "H = A/W and W != 0" & vbLf & "x≈1.41421" & vbLf & "H = A/W" & vbLf &
-            "x = π/4 + 2 π n for n element Z" & vbLf & "Timed out pods: Result"
+            "x = π/4 + 2 π n for n element Z" & vbLf & "W = 2 π" & vbLf & "Timed out pods: Result"
         f.btn_TranslateReverseFormula.PerformClick()
-        Assert.Equal("Height = Area / Width" & vbLf & "x = 1.41421" & vbLf & "x = Math.PI / 4", f.RichTextBox4.Text)
+        Assert.Equal("Height = Area / Width" & vbLf & "x = 1.41421" & vbLf & "x = Math.PI / 4" & vbLf &
+                     "Width = 2 * Math.PI", f.RichTextBox4.Text)
         f.Close()
     End Sub
 
