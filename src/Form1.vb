@@ -158,8 +158,7 @@ Public Class Form1
         Process.Start(Application.StartupPath & "\DotNet and Wolfram operators.txt")
     End Sub
     Private Sub btn_Examples_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Examples.Click
-        ' This relative name resolves against the current working directory, not StartupPath.
-        Process.Start("examples.txt")
+        Process.Start(Application.StartupPath & "\examples.txt")
     End Sub
 #End Region
 
