@@ -13,18 +13,17 @@ Public Class Form1Tests
     <Fact>
     Sub TranslateListsIdentifiersAndWritesMathNotation()
         Dim f As Form1 = NewForm()
+        Dim listed = Function() f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Trim & " " & i.SubItems(1).Text)
         f.btn_TranslateBaseFormula.PerformClick()
         Assert.Equal("", f.RichTextBox2.Text)
         f.RichTextBox1.Text = "Area = Width * Height"
         f.btn_TranslateBaseFormula.PerformClick()
         Assert.Equal("A = W * H", f.RichTextBox2.Text)
-        Assert.Equal({"H Height", "W Width", "A Area"},
-                     f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Trim & " " & i.SubItems(1).Text))
+        Assert.Equal({"H Height", "W Width", "A Area"}, listed())
         f.RichTextBox1.Text = "Math.Sqrt(Area) = Side * Math.PI"
         f.btn_TranslateBaseFormula.PerformClick()
         Assert.Equal("Sqrt ( A ) = S * π", f.RichTextBox2.Text)
-        Assert.Equal({"A Area", "S Side"},
-                     f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Trim & " " & i.SubItems(1).Text))
+        Assert.Equal({"A Area", "S Side"}, listed())
         f.Close()
     End Sub
 
