@@ -246,9 +246,9 @@ Public Class Form1
     End Sub
     Private Sub btn_Test_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Test.Click
 
-        Dim singleLetter As String = ""
+        Dim firstLine As String = ""
         Dim dotNetEquation As String
-        Dim mathNotationEquation As String
+        Dim mathNotationVariable As String
         Dim mathNotationResult As String
 
         ' Get first line 
@@ -260,7 +260,7 @@ Public Class Form1
             Else
                 SelectLine(RichTextBox4, GetFirstSelectedLineIndex(RichTextBox4))
             End If
-            singleLetter = GetFirstSelectedLine(RichTextBox4)
+            firstLine = GetFirstSelectedLine(RichTextBox4)
         End With
 
         ' Update single-letters
@@ -269,18 +269,18 @@ Public Class Form1
 
         ' Extract a single letter from first line
         Dim i As Integer
-        i = singleLetter.IndexOf("=")
+        i = firstLine.IndexOf("=")
         ' The first line must have the form "letter = result". Without "=", nothing is
         ' substituted.
         If i < 0 Then Exit Sub
-        mathNotationEquation = " " & Strings.Left(singleLetter, i)
-        mathNotationEquation = " " & TranslateToMathNotation(mathNotationEquation).Trim & " "
+        mathNotationVariable = " " & Strings.Left(firstLine, i)
+        mathNotationVariable = " " & TranslateToMathNotation(mathNotationVariable).Trim & " "
 
         ' Extract the Result for Math Notation
-        mathNotationResult = singleLetter.Substring(i + 1)
+        mathNotationResult = firstLine.Substring(i + 1)
         mathNotationResult = " (" & TranslateToMathNotation(mathNotationResult).Trim & ") "
 
-        ' From the DotNetFormula, change the Math notation equation to Result
+        ' From the DotNetFormula, change the Math notation variable to Result
         dotNetEquation = RichTextBox1.Text
         ' The trailing space lets a letter at the very end of the formula still match the " a "
         ' pattern.
@@ -289,7 +289,7 @@ Public Class Form1
         ' Both sides are padded with spaces, so only a letter standing alone between spaces is
         ' replaced. The result is wrapped in parentheses to keep its precedence: with " a " → "
         ' (b+c) ", "a*d" becomes "(b+c)*d".
-        dotNetEquation = dotNetEquation.Replace(mathNotationEquation, mathNotationResult)
+        dotNetEquation = dotNetEquation.Replace(mathNotationVariable, mathNotationResult)
 
         dotNetEquation = TranslateToDotNetNotation(dotNetEquation)
         SetTextUsingUndo(RichTextBox1, dotNetEquation)
@@ -299,7 +299,7 @@ Public Class Form1
 
         ' Show result
         SetTextUsingUndo(RichTextBox3, _
-                "The variable """ & mathNotationEquation.Trim & """ has been substituted" & vbCrLf & _
+                "The variable """ & mathNotationVariable.Trim & """ has been substituted" & vbCrLf & _
                 "Now you can test if the equation is ""TRUE""" & vbCrLf & _
                 "Press ""Simplify""")
 
