@@ -401,14 +401,11 @@ Public Class Form1
                                 MessageBox.Show("The letter """ & a & """ is already used", _
                                     "Message from MathHelper")
                             Else
-                                With lv
-                                    Dim lvi As ListViewItem = .Items(i)
-                                    ' The identifier array is updated first, then the ListView,
-                                    ' then the math box is retranslated from the first box.
-                                    SetLetterToIdentifierArray(i, a)
-                                    SetSingleLetterToListView(i, a)
-                                    SetTextUsingUndo(RichTextBox2, TranslateToMathNotation(GetTextWithCRLF(RichTextBox1)))
-                                End With
+                                ' The identifier array is updated first, then the ListView,
+                                ' then the math box is retranslated from the first box.
+                                SetLetterToIdentifierArray(i, a)
+                                SetSingleLetterToListView(i, a)
+                                SetTextUsingUndo(RichTextBox2, TranslateToMathNotation(GetTextWithCRLF(RichTextBox1)))
                             End If
                     End Select
                 End If

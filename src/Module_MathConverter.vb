@@ -218,7 +218,6 @@ Module Module_MathConverter
         ' use variables listed in preferred order
         ' if not available use the first free letter
         Dim Letters() As String = {"a", "b", "c", "d", "f", "g", "h", "j", "k", "l", "m", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", "z"}
-        Dim LastLetterUsed As Integer = 0
         Dim GoodLetterIndex As Integer = 0
         ' Walks backwards over the longest-first list, so shorter names claim their own initial
         ' first.
@@ -276,7 +275,7 @@ Module Module_MathConverter
 
         Dim SS As String() = SplitTextToLines(str)
         str = ""
-        Dim s, s1 As String
+        Dim s As String
         For Each SS_Line As String In SS
             s = SS_Line
             ' Only lines whose first character is followed by " = " or "≈" are kept, that is,
@@ -301,9 +300,7 @@ Module Module_MathConverter
         ' Stripping the periodic terms can make solutions identical, so duplicates are removed
         ' afterwards.
         str = RemoveDuplicatedLines(str)
-        s1 = RemoveTheFinalCrLf(str)
-
-        Return (s1)
+        Return (RemoveTheFinalCrLf(str))
     End Function
     Friend Function MathNotation_SetRegularSpacing_ForKeywords(ByVal s As String) As String
         For Each k As String In MathKeywordsArray
