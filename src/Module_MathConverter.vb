@@ -273,11 +273,11 @@ Module Module_MathConverter
         str = RemoveTheAndConditions(str)
         str = RemoveTheForConditions(str)
 
-        Dim SS As String() = SplitTextToLines(str)
+        Dim lines As String() = SplitTextToLines(str)
         str = ""
         Dim s As String
-        For Each SS_Line As String In SS
-            s = SS_Line
+        For Each line As String In lines
+            s = line
             ' Only lines whose first character is followed by " = " or "≈" are kept, that is,
             ' lines with a one-letter left side.
             If (Mid(s, 2, 3) <> " = ") And (Mid(s, 2, 1) <> "≈") Then Continue For
@@ -363,22 +363,22 @@ Module Module_MathConverter
 
     Friend Function AddMultiplySymbols(ByVal s As String) As String
         Dim sa() As String = s.Split(" ")
-        Dim sst() As String = DecodeTypes(sa)
+        Dim types() As String = DecodeTypes(sa)
         Dim strOut As String = ""
         For i As Integer = 0 To sa.Length - 1
             strOut &= sa(i) & " "
             If (i < sa.Length - 1) Then
-                Dim st1 As String = sst(i)
-                Dim st2 As String = sst(i + 1)
+                Dim leftType As String = types(i)
+                Dim rightType As String = types(i + 1)
                 ' A "*" goes only between two operands: no operator on either side, no keyword or
                 ' "(" on the left, and no ")" on the right. "2 x ( y )" becomes "2 * x * ( y )",
                 ' while "Math.Sin ( x )" stays as it is.
-                If st1 = "Operator" Then Continue For
-                If st2 = "Operator" Then Continue For
+                If leftType = "Operator" Then Continue For
+                If rightType = "Operator" Then Continue For
 
-                If st1 = "Keyword" Then Continue For
-                If st1 = "Open" Then Continue For
-                If st2 = "Close" Then Continue For
+                If leftType = "Keyword" Then Continue For
+                If leftType = "Open" Then Continue For
+                If rightType = "Close" Then Continue For
 
                 strOut &= "* "
             End If
