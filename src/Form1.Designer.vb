@@ -243,7 +243,7 @@ Partial Class Form1
         Me.btn_MicrosoftMath.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btn_MicrosoftMath.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btn_MicrosoftMath.Location = New System.Drawing.Point(462, 7)
-        Me.btn_MicrosoftMath.Name = "btn_OpenMicrosoftMath"
+        Me.btn_MicrosoftMath.Name = "btn_MicrosoftMath"
         Me.btn_MicrosoftMath.Size = New System.Drawing.Size(143, 24)
         Me.btn_MicrosoftMath.TabIndex = 16
         Me.btn_MicrosoftMath.Text = "Microsoft Mathematics"
