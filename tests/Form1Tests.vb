@@ -1,4 +1,4 @@
-''' <summary>Jobs done at the window without Wolfram Alpha.</summary>
+''' <summary>What the window does without Wolfram Alpha.</summary>
 Public Class Form1Tests
     <Fact>
     Sub StartTitlesLoadsSettingsAndShowsTheForm()

@@ -1,4 +1,4 @@
-''' <summary>Rules that the jobs rest on.</summary>
+''' <summary>Rules that the translations and the text size slider rest on.</summary>
 Public Class RulesTests
     <Fact>
     Sub ReverseTranslationKeepsOneLetterSolutionsWithoutConditions()
