@@ -453,7 +453,7 @@ Module Module_MathConverter
         Return (str)
     End Function
     Private Function RemoveDuplicatedLines(ByVal str As String) As String
-        ' preserves position of verious solutions
+        ' preserves position of various solutions
         ' Delete all but the first
         str = str.Replace(vbCrLf, vbLf)
         ' Keeps the first of each repeated line and the order of the rest; blank lines are dropped
